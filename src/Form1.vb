@@ -261,6 +261,12 @@ Partial Public Class Form1
     Public Const ESC As Byte = &H1B
     Public Const FS As Byte = &H1C
     Public Const RS As Byte = &H1E
+    Public Const SP As Byte = &H20      ' スペース
+
+    ' はかり機能番号(KF21:定量, KF22:チェッカ, KF23:計数)
+    Public Const FN_KF21 As Byte = 1
+    Public Const FN_KF22 As Byte = 2
+    Public Const FN_KF23 As Byte = 3
 
 
     ''' <summary>
