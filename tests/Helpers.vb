@@ -59,9 +59,35 @@ Public Module Helpers
         Return rows
     End Function
 
+    ''' <summary> Sets a scale's function and decimals in the database. </summary>
+    Public Sub SetScale(ByVal id As Integer, ByVal fn As Integer, ByVal dp As Integer)
+        Query("UPDATE はかり設定 SET 機能 = @p0, 小数点以下 = @p1 WHERE はかりID = @p2", fn, dp, id)
+    End Sub
+
+    ''' <summary> Stores a preset in the database: scale, count mode, number, name, Lo, Hi, Pa, Jb, Pt, Uw. </summary>
+    Public Sub AddPreset(ByVal ParamArray values() As Object)
+        Query("INSERT INTO 品種テーブル VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9)", values)
+    End Sub
+
+    ''' <summary> A scale's presets in the database, one line each: mode, number, name, Lo, Hi, Pa, Jb, Pt, Uw. </summary>
+    Public Function Presets(ByVal id As Integer) As String()
+        Return Query("SELECT 個数タイプ, 品種番号, 品名, 下限値, 上限値, 適量前, 適量直前, プリセット風袋, 単重 FROM 品種テーブル WHERE はかりID = @p0 ORDER BY 個数タイプ, 品種番号", id).
+            Select(Function(r) String.Join(" ", r)).ToArray()
+    End Function
+
+    ''' <summary> A grid's header texts and its rows as shown, cells joined by "|". </summary>
+    Public Function Shown(ByVal grid As DataGridView) As String()
+        Dim lines As New List(Of String)
+        lines.Add(String.Join("|", grid.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText)))
+        For Each r As DataGridViewRow In grid.Rows
+            lines.Add(String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.FormattedValue)))
+        Next
+        Return lines.ToArray()
+    End Function
+
     ''' <summary> Clicks a grid cell as the mouse would, through the grid's own MouseClick. </summary>
     Public Sub ClickCell(ByVal grid As DataGridView, ByVal col As Integer, ByVal row As Integer)
-        Dim r As Drawing.Rectangle = grid.GetCellDisplayRectangle(col, row, False)
+        Dim r As Rectangle = grid.GetCellDisplayRectangle(col, row, False)
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0)
         GetType(Control).GetMethod("OnMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, New Object() {e})
     End Sub
