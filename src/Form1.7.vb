@@ -118,7 +118,7 @@ Partial Public Class Form1
                     ' This also counts the frame whose wait ended by cancel or error.
                     sndcnt += 1
 
-                    If fSendCanReq = True Then Exit For     ' 中止要求ならfor抜ける
+                    If fSendCanReq = True Or fRcvCan = True Or fRcvErr = True Then Exit For     ' 中止要求・エラーならfor抜ける
 
                 End If
             Next
