@@ -16,6 +16,11 @@ Public Module Helpers
         File.Delete(ConfigFile)
     End Sub
 
+    ''' <summary> Writes a config file that names port as the program's port. </summary>
+    Public Sub UsePort(ByVal port As String)
+        File.WriteAllText(ConfigFile, "<configuration><serialSettings><param key=""PortName"" value=""" & port & """ /></serialSettings></configuration>")
+    End Sub
+
     ''' <summary> Creates Form1 as the program does and shows it, which runs its Load. </summary>
     Public Function StartForm() As Form1
         Dim f As New Form1()
@@ -117,5 +122,137 @@ Public Class PtyPair
     Public Sub Dispose() Implements IDisposable.Dispose
         proc.Kill()
         proc.WaitForExit()
+    End Sub
+End Class
+
+''' <summary> The logger stand-in (stubs/Logger) with a pseudo-terminal pair and a store file of its own. </summary>
+Public Class LoggerStandIn
+    Implements IDisposable
+
+    Public Shared ReadOnly Sjis As Text.Encoding = Text.Encoding.GetEncoding("shift_jis")
+    Public ReadOnly Port As String
+    Public ReadOnly Store As String
+    Private ReadOnly proc As Process
+    Private ReadOnly output As New Concurrent.BlockingCollection(Of String)
+
+    ''' <summary> Starts it, its store file holding storeLines. </summary>
+    Public Sub New(ByVal ParamArray storeLines() As String)
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "logger" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Port = Path.Combine(dir, "port")
+        Store = Path.Combine(dir, "store.txt")
+        File.WriteAllLines(Store, storeLines, Sjis)
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(ExeDir, "Logger.exe") & """ " & Port & " " & Store)
+        psi.UseShellExecute = False
+        psi.RedirectStandardInput = True
+        psi.RedirectStandardOutput = True
+        psi.StandardOutputEncoding = Sjis
+        proc = Process.Start(psi)
+        AddHandler proc.OutputDataReceived, Sub(s, e)
+                                                If e.Data IsNot Nothing Then output.Add(e.Data)
+                                            End Sub
+        proc.BeginOutputReadLine()
+        WaitLine("ロガー")
+    End Sub
+
+    ''' <summary> A line on its standard input: a scale id, or "" for all. </summary>
+    Public Sub Send(ByVal line As String)
+        proc.StandardInput.WriteLine(line)
+        proc.StandardInput.Flush()
+    End Sub
+
+    ''' <summary> Waits, running the form's messages, for an output line that starts with text. </summary>
+    Public Function WaitLine(ByVal text As String) As String
+        Dim limit As Date = Now.AddSeconds(15)
+        Dim line As String = Nothing
+        While Now < limit
+            If output.TryTake(line, 10) AndAlso line.StartsWith(text) Then Return line
+            Application.DoEvents()
+        End While
+        Return Nothing
+    End Function
+
+    Public Function Records() As String()
+        Return File.ReadAllLines(Store, Sjis)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        proc.StandardInput.Close()
+        If Not proc.WaitForExit(5000) Then proc.Kill()
+    End Sub
+End Class
+
+''' <summary>
+''' The test itself at the far end of a pseudo-terminal pair: it collects the frames the program sends
+''' (SOH ... ETX BCC CR), answers each with Answer(frame index), or not at all for Nothing, and writes
+''' what the test gives it.
+''' </summary>
+Public Class RawPeer
+    Implements IDisposable
+
+    Public ReadOnly Pair As New PtyPair()
+    Public ReadOnly Frames As New List(Of Byte())
+    Public ReadOnly Replies As New Concurrent.BlockingCollection(Of Byte)
+    Public Answer As Func(Of Integer, Byte?) = Function(i) 6
+    Private ReadOnly input As New FileStream(Pair.B, FileMode.Open, FileAccess.Read, FileShare.ReadWrite, 1)
+    Private ReadOnly outp As New FileStream(Pair.B, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+
+    Public Sub New()
+        Dim t As New Threading.Thread(AddressOf ReadLoop)
+        t.IsBackground = True
+        t.Start()
+    End Sub
+
+    Private Sub ReadLoop()
+        Dim frame As New List(Of Byte)
+        Dim afterEtx As Integer = -1
+        Try
+            Dim b As Integer = input.ReadByte()
+            While b >= 0
+                If frame.Count = 0 AndAlso b <> 1 Then
+                    Replies.Add(CByte(b))
+                Else
+                    frame.Add(CByte(b))
+                    If afterEtx >= 0 Then
+                        afterEtx += 1
+                    ElseIf b = 3 Then
+                        afterEtx = 0
+                    End If
+                    If afterEtx = 2 Then
+                        Dim reply As Byte?
+                        SyncLock Frames
+                            Frames.Add(frame.ToArray())
+                            reply = Answer(Frames.Count - 1)
+                        End SyncLock
+                        frame.Clear()
+                        afterEtx = -1
+                        If reply.HasValue Then Write({reply.Value})
+                    End If
+                End If
+                b = input.ReadByte()
+            End While
+        Catch ex As IOException
+        End Try
+    End Sub
+
+    Public Sub Write(ByVal bytes() As Byte)
+        outp.Write(bytes, 0, bytes.Length)
+        outp.Flush()
+    End Sub
+
+    ''' <summary> A frame as the protocol has it, with n fields and the payload in Shift-JIS. </summary>
+    Public Shared Function Frame(ByVal n As Integer, ByVal payload As String) As Byte()
+        Dim body As New List(Of Byte) From {&H30, CByte(48 + n), &H20, &H20, 2}
+        body.AddRange(LoggerStandIn.Sjis.GetBytes(payload))
+        body.Add(3)
+        Dim bcc As Byte = 0
+        For Each x As Byte In body
+            bcc = bcc Xor x
+        Next
+        Return New Byte() {1, 1}.Concat(body).Concat({bcc, CByte(13)}).ToArray()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Pair.Dispose()
     End Sub
 End Class

@@ -96,12 +96,12 @@ Public Class StartTests
     <Fact>
     Public Sub ReconnectOpensTheSavedPortOrSaysWhyNot()
         Using pty As New PtyPair()
-            File.WriteAllText(ConfigFile, "<configuration><serialSettings><param key=""PortName"" value=""" & pty.A & """ /></serialSettings></configuration>")
+            UsePort(pty.A)
             f = StartForm()
             f.再接続ToolStripMenuItem.PerformClick()
             Assert.Equal("通信ポートを開きました", f.MsgText.Text)
         End Using
-        File.WriteAllText(ConfigFile, "<configuration><serialSettings><param key=""PortName"" value=""/dev/no-such-port"" /></serialSettings></configuration>")
+        UsePort("/dev/no-such-port")
         f.Dispose()
         f = StartForm()
         f.再接続ToolStripMenuItem.PerformClick()
