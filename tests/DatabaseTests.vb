@@ -1,17 +1,11 @@
 ''' <summary> The database jobs of the はかり設定, 品種データ and 全体操作 tabs. </summary>
 Public Class DatabaseTests
-    Implements IDisposable
-
-    Private f As Form1
+    Inherits FormTest
 
     ''' <summary> A first start makes the database; the test's own scales and presets go in before the next start. </summary>
     Public Sub New()
         Fresh()
         StartForm().Dispose()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then f.Dispose()
     End Sub
 
     <Fact>

@@ -99,6 +99,17 @@ Public Module Helpers
 
 End Module
 
+''' <summary> A test that starts the program's form as f, which it disposes at the end. </summary>
+Public MustInherit Class FormTest
+    Implements IDisposable
+
+    Protected f As Form1
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If f IsNot Nothing Then f.Dispose()
+    End Sub
+End Class
+
 ''' <summary> A linked pair of raw pseudo-terminals made by socat: bytes written to A are read from B. </summary>
 Public Class PtyPair
     Implements IDisposable

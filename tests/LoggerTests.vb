@@ -1,8 +1,6 @@
 ''' <summary> Sending presets to the logger (ＰＣ → ロガー) and reading them back (ロガー → ＰＣ). </summary>
 Public Class LoggerTests
-    Implements IDisposable
-
-    Private f As Form1
+    Inherits FormTest
     Private Const NAK As Byte = &H15
 
     Private ReadOnly sent() As String = {
@@ -22,10 +20,6 @@ Public Class LoggerTests
         AddPreset(0, False, 2, "B", 10, 11, 9, 0, 0, 0)
         AddPreset(1, False, 5, "CHK", 1.25, 1.5, 1, 2, 0.1, 0.05)
         AddPreset(2, True, 7, "CNT", 10, 20, 8, 1, 0.5, 1.25)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then f.Dispose()
     End Sub
 
     Private Const SendTab As Integer = 3       ' ＰＣ → ロガー

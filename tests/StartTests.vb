@@ -1,15 +1,9 @@
 ''' <summary> The start, and the ファイル menu: 設定, 再接続, バージョン表示, 終了. </summary>
 Public Class StartTests
-    Implements IDisposable
-
-    Private f As Form1
+    Inherits FormTest
 
     Public Sub New()
         Fresh()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If f IsNot Nothing Then f.Dispose()
     End Sub
 
     <Fact>
