@@ -378,12 +378,12 @@ Partial Public Class Form1
         fNum = Not IsNumeric(TextBoxListItem1.Text)
         If fNum Or PluSclData.fn = 0 Then
             ' 未入力
-            EditDataChk()
             If PluSclData.fn <> 3 Then
                 PluDataEdit.Lo = Nothing
             Else
                 PluDataEdit.Uw = Nothing
             End If
+            EditDataChk()
         Else
             If PluSclData.fn <> 3 Then
                 PluDataEdit.Lo = TextBoxListItem1.Text
@@ -473,12 +473,12 @@ Partial Public Class Form1
         fNum = Not IsNumeric(TextBoxListItem3.Text)
         If fNum Or PluSclData.fn = 0 Then
             ' 未入力
-            EditDataChk()
             If PluSclData.fn <> 3 Then
                 PluDataEdit.Pa = Nothing
             Else
                 PluDataEdit.Hi = Nothing
             End If
+            EditDataChk()
         Else
             If PluSclData.fn <> 3 Then
                 PluDataEdit.Pa = TextBoxListItem3.Text
@@ -524,14 +524,14 @@ Partial Public Class Form1
             If PluSclData.fn <> 3 Then
                 ' An out-of-range entry puts the previous value back; that assignment re-enters
                 ' this handler with the old value, and the caret is set to the end.
-                If wk <= 255 Then
+                If wk >= 0 And wk <= 255 Then
                     PluDataEdit.Jb = wk
                 Else
                     TextBoxListItem4.Text = PluDataEdit.Jb
                     TextBoxListItem4.Select(TextBoxListItem4.TextLength, 0)
                 End If
             Else
-                If wk < 10000 Then      '個数00000-9999
+                If wk >= 0 And wk < 10000 Then      '個数00000-9999
                     PluDataEdit.Pa = wk
                 Else
                     TextBoxListItem4.Text = PluDataEdit.Pa
@@ -577,7 +577,7 @@ Partial Public Class Form1
                 PluDataEdit.Pt = TextBoxListItem5.Text
             Else
                 wk = CLng(TextBoxListItem5.Text)
-                If wk <= 255 Then
+                If wk >= 0 And wk <= 255 Then
                     PluDataEdit.Jb = wk
                 Else
                     TextBoxListItem5.Text = PluDataEdit.Jb
@@ -610,6 +610,11 @@ Partial Public Class Form1
         fNum = Not IsNumeric(TextBoxListItem6.Text)
         If fNum Or PluSclData.fn = 0 Or PluSclData.fn = 1 Then
             ' 未入力
+            If PluSclData.fn = 2 Then
+                PluDataEdit.Uw = Nothing
+            ElseIf PluSclData.fn = 3 Then
+                PluDataEdit.Pt = Nothing
+            End If
             EditDataChk()
         Else
             If PluSclData.fn <> 3 Then

@@ -225,4 +225,36 @@ Public Class DatabaseTests
         Assert.Equal({"100.0", "5.0"}, {f.TextBoxListItem1.Text, f.TextBoxListItem2.Text})
     End Sub
 
+    <Fact>
+    Public Sub AnEmptiedOrNegativeEntryIsNeitherShownValidNorStored()
+        SetScale(2, 2, 1)
+        SetScale(5, 3, 0)
+        f = StartForm()
+        f.ComboBoxListSclId.SelectedIndex = 2
+        f.TextBoxListNo.Text = "5"
+        f.TextBoxListItem1.Text = "10"
+        f.TextBoxListItem3.Text = "11"
+        Assert.Equal(Color.MistyRose, f.TextBoxListItem3.BackColor)
+        f.TextBoxListItem3.Text = ""
+        Assert.Equal(SystemColors.Window, f.TextBoxListItem3.BackColor)
+        f.TextBoxListItem1.Text = ""
+        Assert.Equal({SystemColors.Control, SystemColors.Control}, {f.TextBoxListName.BackColor, f.TextBoxListItem2.BackColor})
+
+        f.TextBoxListItem1.Text = "10"
+        f.TextBoxListItem2.Text = "12"
+        f.TextBoxListItem4.Text = "3"
+        f.TextBoxListItem4.Text = "-1"
+        Assert.Equal("3", f.TextBoxListItem4.Text)
+        f.TextBoxListItem6.Text = "0.5"
+        f.TextBoxListItem6.Text = ""
+        f.ButtonListWrite.PerformClick()
+        Assert.Equal({"False 5  10 12 0 3 0 0"}, Presets(2))
+
+        f.ComboBoxListSclId.SelectedIndex = 5
+        f.TextBoxListNo.Text = "1"
+        f.TextBoxListItem4.Text = "-2"
+        f.TextBoxListItem5.Text = "-1"
+        Assert.Equal({"0", "0"}, {f.TextBoxListItem4.Text, f.TextBoxListItem5.Text})
+    End Sub
+
 End Class
