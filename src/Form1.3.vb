@@ -283,14 +283,18 @@ Partial Public Class Form1
                                     If b = &H3 Then RcvMode = RCV_MODE.BCC   'ETX
                                 End If
                             Case RCV_MODE.CR
-                                ' The frame is checked on the first byte after the BCC, whatever
-                                ' that byte is. If that byte is ENQ or SOH, the branch above
-                                ' restarts the frame instead and this check never runs.
+                                ' The frame is checked once, on the first byte after the BCC,
+                                ' whatever that byte is; its length is then cleared, so further
+                                ' bytes (a LF after the CR) are passed over until the next ENQ or
+                                ' SOH. If that byte is ENQ or SOH, the branch above restarts the
+                                ' frame instead and this check never runs.
+                                If bAryRcvLen = 0 Then Exit Select
                                 If RcvBcc = 0 Then
                                     Call Rcvデータ解析(bAryRcv, bAryRcvLen)
                                 Else
                                     SerialPort1.Write(Chr(&H15))   'NAK
                                 End If
+                                bAryRcvLen = 0
                             Case RCV_MODE.ACK
                                 Select b
                                     Case &H6   'ACK
@@ -496,11 +500,16 @@ Partial Public Class Form1
             wdp = 0
 
             ' Fields are applied in arrival order. MM must come before CD, and CD before the
-            ' per-item fields, because sclId and pno start at 0 and keep their last value.
+            ' per-item fields, because sclId and pno start at 0 and keep their last value. A frame
+            ' with no field, or for a scale above 9 or an item above 99, is ignored: the arrays
+            ' hold scales 0 to 9 and items 0 to 99.
+            If RcvDataAryCnt = 0 Then Exit Sub
             For idx = 0 To CByte(RcvDataAryCnt - 1)
 
                 Select Case RcvDataAry(idx).hd
-                    Case "MM" : sclId = CByte(RcvDataAry(idx).data)
+                    Case "MM"
+                        If CInt(RcvDataAry(idx).data) > 9 Then Exit Sub
+                        sclId = CByte(RcvDataAry(idx).data)
                     Case "KF"
                         Select Case RcvDataAry(idx).data
                             Case "21" : fno = 1
@@ -509,6 +518,7 @@ Partial Public Class Form1
                             Case Else : fno = 0
                         End Select
                     Case "CD"
+                        If CInt(RcvDataAry(idx).data) > 99 Then Exit Sub
                         pno = CByte(RcvDataAry(idx).data)
                         RcvPluData(sclId, pno).No = pno
                         RcvPluData(sclId, pno).Use = True

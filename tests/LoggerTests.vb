@@ -265,4 +265,31 @@ Public Class LoggerTests
         Assert.Equal(before, {Presets(0)(0), Presets(1)(0), Presets(2)(0)})
     End Sub
 
+    <Fact>
+    Public Sub AFrameIsTakenOnceAndOneThatCannotBeStoredIsPassedOver()
+        Using peer As New RawPeer()
+            StartOn(peer.Pair.A, ReceiveTab)
+            f.ButtonRcvStart.PerformClick()
+            For Each payload As String In {"", "MM12,KF21,CD01,NNB,", "MM3,KF21,CD100,NNC,", "MM3,KF21,CD01,NNA,PL    10,PH    11,LN     9,LJ  0,PT     0,"}
+                peer.Write(RawPeer.Frame(9, payload).Concat({CByte(10)}).ToArray())
+                Assert.Equal(CType(6, Byte?), NextReply(peer, 3000))
+            Next
+            Assert.Null(NextReply(peer, 500))
+            f.ButtonRcvEnd.PerformClick()
+
+            Assert.Equal({"ID|機能|件", "0||0", "1||0", "2||0", "3|定量|1"}, Shown(f.DataGridViewRcvScl).Take(5))
+        End Using
+    End Sub
+
+    ''' <summary> The program's next reply to peer within ms, the form running meanwhile; Nothing if none came. </summary>
+    Private Function NextReply(ByVal peer As RawPeer, ByVal ms As Integer) As Byte?
+        Dim b As Byte
+        Dim limit As Date = Now.AddMilliseconds(ms)
+        While Now < limit
+            If peer.Replies.TryTake(b, 10) Then Return b
+            Application.DoEvents()
+        End While
+        Return Nothing
+    End Function
+
 End Class
