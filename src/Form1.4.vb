@@ -312,7 +312,7 @@ Partial Public Class Form1
             ' range throws.
             id = dt.Rows(n).Item(0)
             SclData(id).fn = dt.Rows(n).Item(1)
-            Select Case SclData(n).fn
+            Select Case SclData(id).fn
                 Case 1
                     SclData(id).fname = "定量"
                 Case 2

@@ -403,7 +403,7 @@ Public Class paramClass
         ' For Tool.exe this gives Tool.config, a separate file from the framework's
         ' Tool.exe.config.
         strConfigPath = Path.ChangeExtension(asm.Location, ".config")
-        strTmpConfigPath = str & "tmp.config"
+        strTmpConfigPath = str & "\tmp.config"
         ' Both CSV paths sit in the program's own directory.
         strInCsvPath = str & "\in.csv"
         strOutCsvPath = str & "\out.csv"
