@@ -266,7 +266,7 @@ Partial Public Class Form1
         Dim s As String = ""
 
         For i = 0 To bArySendLen - 1
-            If bArySend(i) < &H20 Then
+            If bArySend(i) < SP Then
                 sHex = aryCtrlStr(bArySend(i))
                 s = s & "<" & sHex & ">"
             Else

@@ -208,14 +208,14 @@ Partial Public Class Form1
 
     Private Sub SerialPort1_DataReceived(sender As Object, e As SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         Dim bufCnt As Integer
-        Dim bArrayRcv(256) As Byte
+        Dim bArrayRcv(RCV_BUFSIZE) As Byte
 
         bufCnt = 0
         Try
             ' At most 256 bytes are taken per event, and anything beyond stays in the port buffer.
             ' A read exception ends the loop, and the bytes already read are still parsed.
             While SerialPort1.BytesToRead > 0
-                If bufCnt < 256 Then
+                If bufCnt < RCV_BUFSIZE Then
                     bArrayRcv(bufCnt) = CByte(SerialPort1.ReadByte())
                     bufCnt += 1
                 Else
@@ -266,7 +266,7 @@ Partial Public Class Form1
                     ' ENQ or SOH restarts the frame in any state except BCC, dropping any partly
                     ' collected frame. The checksum covers every byte after it, up to and
                     ' including ETX.
-                    If b = &H5 Or b = &H1 Then   'ENQ,SOH
+                    If b = ENQ Or b = SOH Then
                         bAryRcvLen = 0
                         RcvBcc = 0
                         RcvMode = RCV_MODE.ETX
@@ -276,11 +276,11 @@ Partial Public Class Form1
                                 ' Bytes past 256 are dropped, including a late ETX. The state then
                                 ' never reaches BCC, and the frame is abandoned until the next ENQ
                                 ' or SOH.
-                                If bAryRcvLen < 256 Then
+                                If bAryRcvLen < RCV_BUFSIZE Then
                                     bAryRcv(bAryRcvLen) = b
                                     RcvBcc = RcvBcc Xor b
                                     bAryRcvLen += 1
-                                    If b = &H3 Then RcvMode = RCV_MODE.BCC   'ETX
+                                    If b = ETX Then RcvMode = RCV_MODE.BCC
                                 End If
                             Case RCV_MODE.CR
                                 ' The frame is checked once, on the first byte after the BCC,
@@ -292,21 +292,21 @@ Partial Public Class Form1
                                 If RcvBcc = 0 Then
                                     Call Rcvデータ解析(bAryRcv, bAryRcvLen)
                                 Else
-                                    SerialPort1.Write(Chr(&H15))   'NAK
+                                    SerialPort1.Write(Chr(NAK))
                                 End If
                                 bAryRcvLen = 0
                             Case RCV_MODE.ACK
                                 Select b
-                                    Case &H6   'ACK
+                                    Case ACK
                                         fRcvAck = True
-                                    Case &H15   'NAK
+                                    Case NAK
                                         If RcvRetry > 0 Then
                                             SerialPort1.Write(bArySend, 0, bArySendLen)
                                             RcvRetry -= 1
                                         Else
                                             fRcvErr = True
                                         End If
-                                    Case &H18   'CAN
+                                    Case CAN
                                         fRcvCan = True
                                     Case Else
 
@@ -329,10 +329,10 @@ Partial Public Class Form1
 
         bufp = 0
 
-        While bBuf(bufp) <> &H2   'STX
+        While bBuf(bufp) <> STX
             If bufp >= bBufLen Then
                 ' If no STX is found inside the frame, CAN is sent instead of ACK.
-                SerialPort1.Write(Chr(&H18))   'CAN
+                SerialPort1.Write(Chr(CAN))
                 Exit Sub
             End If
             bufp += 1
@@ -347,11 +347,11 @@ Partial Public Class Form1
         fData = True
 
         While bufp < bBufLen
-            If bBuf(bufp) = &H3 Then   'ETX
+            If bBuf(bufp) = ETX Then
                 Call Rcvデータ格納()
                 ' ACK is sent only after the fields have been stored. A frame with no ETX after
                 ' the STX gets no reply at all.
-                SerialPort1.Write(Chr(&H6))   'ACK
+                SerialPort1.Write(Chr(ACK))
                 Exit Sub
             End If
 
