@@ -330,7 +330,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBoxListName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxListName.TextChanged
-        Dim en As System.Text.Encoding = System.Text.Encoding.GetEncoding(932)
         Dim len As Integer
         Dim str As String
 
@@ -369,14 +368,11 @@ Partial Public Class Form1
     ''' Item1 is Lo for fn 1 and 2 and Uw for fn 3. A non-numeric entry clears that field.
     ''' </summary>
     Private Sub TextBoxListItem1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxListItem1.TextChanged
-        Dim fNum As Boolean
-
         If fEditUiChange Then
             Exit Sub
         End If
 
-        fNum = Not IsNumeric(TextBoxListItem1.Text)
-        If fNum Or PluSclData.fn = 0 Then
+        If Not IsNumeric(TextBoxListItem1.Text) Or PluSclData.fn = 0 Then
             ' 未入力
             If PluSclData.fn <> 3 Then
                 PluDataEdit.Lo = Nothing
@@ -415,14 +411,11 @@ Partial Public Class Form1
     ''' Item2 is Hi for fn 1 and 2 and Lo for fn 3.
     ''' </summary>
     Private Sub TextBoxListItem2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxListItem2.TextChanged
-        Dim fNum As Boolean
-
         If fEditUiChange Then
             Exit Sub
         End If
 
-        fNum = Not IsNumeric(TextBoxListItem2.Text)
-        If fNum Or PluSclData.fn = 0 Then
+        If Not IsNumeric(TextBoxListItem2.Text) Or PluSclData.fn = 0 Then
             ' 未入力
             If PluSclData.fn <> 3 Then
                 If PluSclData.fn = 1 Then
@@ -464,14 +457,11 @@ Partial Public Class Form1
     ''' Item3 is Pa for fn 1 and 2 and Hi for fn 3.
     ''' </summary>
     Private Sub TextBoxListItem3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxListItem3.TextChanged
-        Dim fNum As Boolean
-
         If fEditUiChange Then
             Exit Sub
         End If
 
-        fNum = Not IsNumeric(TextBoxListItem3.Text)
-        If fNum Or PluSclData.fn = 0 Then
+        If Not IsNumeric(TextBoxListItem3.Text) Or PluSclData.fn = 0 Then
             ' 未入力
             If PluSclData.fn <> 3 Then
                 PluDataEdit.Pa = Nothing
@@ -502,15 +492,13 @@ Partial Public Class Form1
     ''' Item4 is Jb (0 to 255) for fn 1 and 2 and Pa (below 10000) for fn 3.
     ''' </summary>
     Private Sub TextBoxListItem4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxListItem4.TextChanged
-        Dim fNum As Boolean
         Dim wk As Long
 
         If fEditUiChange Then
             Exit Sub
         End If
 
-        fNum = Not IsNumeric(TextBoxListItem4.Text)
-        If fNum Or PluSclData.fn = 0 Then
+        If Not IsNumeric(TextBoxListItem4.Text) Or PluSclData.fn = 0 Then
             ' 未入力
             If PluSclData.fn <> 3 Then
                 PluDataEdit.Jb = Nothing
@@ -555,15 +543,13 @@ Partial Public Class Form1
     ''' Item5 is Pt for fn 1 and 2 and Jb (0 to 255) for fn 3.
     ''' </summary>
     Private Sub TextBoxListItem5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxListItem5.TextChanged
-        Dim fNum As Boolean
         Dim wk As Long
 
         If fEditUiChange Then
             Exit Sub
         End If
 
-        fNum = Not IsNumeric(TextBoxListItem5.Text)
-        If fNum Or PluSclData.fn = 0 Then
+        If Not IsNumeric(TextBoxListItem5.Text) Or PluSclData.fn = 0 Then
             ' 未入力
             If PluSclData.fn <> 3 Then
                 PluDataEdit.Pt = Nothing
@@ -601,14 +587,11 @@ Partial Public Class Form1
     ''' Item6 is Uw for fn 2 and Pt for fn 3; fn 0 and 1 ignore it.
     ''' </summary>
     Private Sub TextBoxListItem6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxListItem6.TextChanged
-        Dim fNum As Boolean
-
         If fEditUiChange Then
             Exit Sub
         End If
 
-        fNum = Not IsNumeric(TextBoxListItem6.Text)
-        If fNum Or PluSclData.fn = 0 Or PluSclData.fn = 1 Then
+        If Not IsNumeric(TextBoxListItem6.Text) Or PluSclData.fn = 0 Or PluSclData.fn = 1 Then
             ' 未入力
             If PluSclData.fn = 2 Then
                 PluDataEdit.Uw = Nothing

@@ -44,7 +44,7 @@ Partial Public Class Form1
         cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDbFile
 
         'データアダプタのインスタンス作成
-        da = New OleDbDataAdapter("SELECT * FROM 品種テーブル WHERE はかりID=" & CStr(ssid) & " ORDER BY 品種番号", cn)
+        da = New OleDbDataAdapter("SELECT * FROM 品種テーブル WHERE はかりID=" & ssid & " ORDER BY 品種番号", cn)
 
 
         'DBのテーブルをdsにコピー
@@ -183,7 +183,7 @@ Partial Public Class Form1
         cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDbFile
 
         'データアダプタのインスタンス作成
-        da = New OleDbDataAdapter("SELECT * FROM 品種テーブル WHERE はかりID=" & CStr(ssid) & " ORDER BY 品種番号", cn)
+        da = New OleDbDataAdapter("SELECT * FROM 品種テーブル WHERE はかりID=" & ssid & " ORDER BY 品種番号", cn)
 
         'DBのテーブルをdsにコピー
         da.Fill(ds, "t_品種テーブル")
@@ -249,7 +249,7 @@ Partial Public Class Form1
         cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDbFile
 
         'データアダプタのインスタンス作成
-        da = New OleDbDataAdapter("SELECT * FROM 品種テーブル WHERE はかりID=" & CStr(sid) & " ORDER BY 品種番号", cn)
+        da = New OleDbDataAdapter("SELECT * FROM 品種テーブル WHERE はかりID=" & sid & " ORDER BY 品種番号", cn)
 
         'DBのテーブルをdsにコピー
         da.Fill(ds, "t_品種テーブル")
@@ -295,8 +295,6 @@ Partial Public Class Form1
         Dim fn As Integer
         Dim si As Integer
         Dim pluId As Integer
-        Dim ssi As Integer
-        Dim pluIdx As Integer
         Dim fExist As Boolean
 
         '品種ポジティブチェック
@@ -319,7 +317,7 @@ Partial Public Class Form1
         cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDbFile
 
         'データアダプタのインスタンス作成
-        da = New OleDbDataAdapter("SELECT * FROM 品種テーブル WHERE はかりID=" & CStr(ssid) & " ORDER BY 品種番号", cn)
+        da = New OleDbDataAdapter("SELECT * FROM 品種テーブル WHERE はかりID=" & ssid & " ORDER BY 品種番号", cn)
 
         'DBのテーブルをdsにコピー
         da.Fill(ds, "t_品種テーブル")
@@ -334,16 +332,14 @@ Partial Public Class Form1
         ' Slots 1 to 99 are indexed by the receive slot sid, while the database is filtered by the
         ' scale ID read from that slot.
         For pluId = 1 To 99
-            ssi = sid
-            pluIdx = pluId
-            If RcvPluData(ssi, pluIdx).Use = False Then
+            If RcvPluData(sid, pluId).Use = False Then
                 ' Empty slots remove the stored record only when the delete option is checked;
                 ' otherwise records the scale no longer holds are kept.
                 If CheckBoxRcvDel.Checked = True Then
                     For si = 0 To dt.Rows.Count - 1
                         'レコードが削除されていない
                         If dt.Rows(si).RowState <> DataRowState.Deleted Then
-                            If dt.Rows(si)(2) = RcvPluData(ssi, pluIdx).No And dt.Rows(si)(1) = fsi Then
+                            If dt.Rows(si)(2) = RcvPluData(sid, pluId).No And dt.Rows(si)(1) = fsi Then
                                 'レコードの削除
                                 dt.Rows(si).Delete()
                                 Exit For
@@ -359,14 +355,14 @@ Partial Public Class Form1
                     If dt.Rows(si).RowState <> DataRowState.Deleted Then
                         ' A record is matched by the product number carried in the received data,
                         ' not by the slot index.
-                        If dt.Rows(si)(2) = RcvPluData(ssi, pluIdx).No And dt.Rows(si)(1) = fsi Then
-                            dt.Rows(si)(3) = RcvPluData(ssi, pluIdx).Name
-                            dt.Rows(si)(4) = RcvPluData(ssi, pluIdx).Lo
-                            dt.Rows(si)(5) = RcvPluData(ssi, pluIdx).Hi
-                            dt.Rows(si)(6) = RcvPluData(ssi, pluIdx).Pa
-                            dt.Rows(si)(7) = RcvPluData(ssi, pluIdx).Jb
-                            dt.Rows(si)(8) = RcvPluData(ssi, pluIdx).Pt
-                            dt.Rows(si)(9) = RcvPluData(ssi, pluIdx).Uw
+                        If dt.Rows(si)(2) = RcvPluData(sid, pluId).No And dt.Rows(si)(1) = fsi Then
+                            dt.Rows(si)(3) = RcvPluData(sid, pluId).Name
+                            dt.Rows(si)(4) = RcvPluData(sid, pluId).Lo
+                            dt.Rows(si)(5) = RcvPluData(sid, pluId).Hi
+                            dt.Rows(si)(6) = RcvPluData(sid, pluId).Pa
+                            dt.Rows(si)(7) = RcvPluData(sid, pluId).Jb
+                            dt.Rows(si)(8) = RcvPluData(sid, pluId).Pt
+                            dt.Rows(si)(9) = RcvPluData(sid, pluId).Uw
                             fExist = True
                             Exit For
                         End If
@@ -379,14 +375,14 @@ Partial Public Class Form1
                     dr = dt.NewRow
                     dr(0) = ssid
                     dr(1) = fsi
-                    dr(2) = RcvPluData(ssi, pluIdx).No
-                    dr(3) = RcvPluData(ssi, pluIdx).Name
-                    dr(4) = RcvPluData(ssi, pluIdx).Lo
-                    dr(5) = RcvPluData(ssi, pluIdx).Hi
-                    dr(6) = RcvPluData(ssi, pluIdx).Pa
-                    dr(7) = RcvPluData(ssi, pluIdx).Jb
-                    dr(8) = RcvPluData(ssi, pluIdx).Pt
-                    dr(9) = RcvPluData(ssi, pluIdx).Uw
+                    dr(2) = RcvPluData(sid, pluId).No
+                    dr(3) = RcvPluData(sid, pluId).Name
+                    dr(4) = RcvPluData(sid, pluId).Lo
+                    dr(5) = RcvPluData(sid, pluId).Hi
+                    dr(6) = RcvPluData(sid, pluId).Pa
+                    dr(7) = RcvPluData(sid, pluId).Jb
+                    dr(8) = RcvPluData(sid, pluId).Pt
+                    dr(9) = RcvPluData(sid, pluId).Uw
                     dt.Rows.Add(dr)
                 End If
             End If
@@ -417,7 +413,6 @@ Partial Public Class Form1
         Dim fn As Integer       '機能 回数制×でも重量制でもなければ0
         Dim si As Integer       '品種id値
         Dim ssid As Byte        '定数として使用するためByteにキャスト
-        Dim ssi As Integer      '定数として使用するため
 
         ' Indices 0 to 100 exist but only 1 to 99 are used; True means no stored row of this mode
         ' was found for the slot yet, so the slot is inserted below if it is in use.
@@ -445,7 +440,7 @@ Partial Public Class Form1
         cn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & strDbFile
 
         'データアダプタのインスタンス作成
-        da = New OleDbDataAdapter("SELECT * FROM 品種テーブル WHERE はかりID=" & CStr(ssid) & " ORDER BY 品種番号", cn)
+        da = New OleDbDataAdapter("SELECT * FROM 品種テーブル WHERE はかりID=" & ssid & " ORDER BY 品種番号", cn)
 
         'DBのテーブルをdsにコピー
         da.Fill(ds, "t_品種テーブル")
@@ -468,23 +463,22 @@ Partial Public Class Form1
             ' The stored product number is used directly as the index into SndPluData, so every
             ' record number saved for this scale must be a valid slot of that array.
             si = CInt(dt.Rows(i).Item(2))
-            ssi = si
             ' Rows of the other mode are left untouched; each scale keeps separate record sets for
             ' the positive-check mode and the other modes.
             If dt.Rows(i)(1) = fsi Then
-                If SndPluData(ssi).Use = False Then
+                If SndPluData(si).Use = False Then
                     ' Rows filled from the database are Unchanged, so Delete only marks them
                     ' Deleted and they stay in the collection; the index i stays valid for the
                     ' rest of the loop.
                     dt.Rows(i).Delete() '削除
                 Else
-                    dt.Rows(i)(3) = SndPluData(ssi).Name
-                    dt.Rows(i)(4) = SndPluData(ssi).Lo
-                    dt.Rows(i)(5) = SndPluData(ssi).Hi
-                    dt.Rows(i)(6) = SndPluData(ssi).Pa
-                    dt.Rows(i)(7) = SndPluData(ssi).Jb
-                    dt.Rows(i)(8) = SndPluData(ssi).Pt
-                    dt.Rows(i)(9) = SndPluData(ssi).Uw
+                    dt.Rows(i)(3) = SndPluData(si).Name
+                    dt.Rows(i)(4) = SndPluData(si).Lo
+                    dt.Rows(i)(5) = SndPluData(si).Hi
+                    dt.Rows(i)(6) = SndPluData(si).Pa
+                    dt.Rows(i)(7) = SndPluData(si).Jb
+                    dt.Rows(i)(8) = SndPluData(si).Pt
+                    dt.Rows(i)(9) = SndPluData(si).Uw
                     ' Marks the slot as already present, so the insert loop below does not add a
                     ' second row with the same product number.
                     ssvfsi(si) = False '既に応答有を記録。updateを保証
@@ -496,19 +490,18 @@ Partial Public Class Form1
 
         '応答が無かった品種は新規追加
         For si = 1 To 99
-            ssi = si
-            If SndPluData(ssi).Use = True And ssvfsi(si) = True Then
+            If SndPluData(si).Use = True And ssvfsi(si) = True Then
                 dr = dt.NewRow
                 dr(0) = ssid
                 dr(1) = fsi
-                dr(2) = SndPluData(ssi).No
-                dr(3) = SndPluData(ssi).Name
-                dr(4) = SndPluData(ssi).Lo
-                dr(5) = SndPluData(ssi).Hi
-                dr(6) = SndPluData(ssi).Pa
-                dr(7) = SndPluData(ssi).Jb
-                dr(8) = SndPluData(ssi).Pt
-                dr(9) = SndPluData(ssi).Uw
+                dr(2) = SndPluData(si).No
+                dr(3) = SndPluData(si).Name
+                dr(4) = SndPluData(si).Lo
+                dr(5) = SndPluData(si).Hi
+                dr(6) = SndPluData(si).Pa
+                dr(7) = SndPluData(si).Jb
+                dr(8) = SndPluData(si).Pt
+                dr(9) = SndPluData(si).Uw
                 dt.Rows.Add(dr)
             End If
         Next
@@ -538,9 +531,9 @@ Partial Public Class Form1
 
             ' Combo indices equal the scale ID, function and decimal values, so each list must be
             ' ordered to match. Setting them fires their change handlers.
-            ComboBoxSetSclId.SelectedIndex = CInt(SclDataEdit.id)
-            ComboBoxSetFunc.SelectedIndex = CInt(SclDataEdit.fn)
-            ComboBoxSetDp.SelectedIndex = CInt(SclDataEdit.dp)
+            ComboBoxSetSclId.SelectedIndex = SclDataEdit.id
+            ComboBoxSetFunc.SelectedIndex = SclDataEdit.fn
+            ComboBoxSetDp.SelectedIndex = SclDataEdit.dp
             ' Forced off after the handlers above run, so a fresh selection never starts with the
             ' save button enabled.
             ButtonSetOk.Enabled = False
@@ -568,8 +561,8 @@ Partial Public Class Form1
             SclDataEdit.fn = SclData(SclDataEdit.id).fn
             SclDataEdit.dp = SclData(SclDataEdit.id).dp
 
-            ComboBoxSetFunc.SelectedIndex = CInt(SclDataEdit.fn)
-            ComboBoxSetDp.SelectedIndex = CInt(SclDataEdit.dp)
+            ComboBoxSetFunc.SelectedIndex = SclDataEdit.fn
+            ComboBoxSetDp.SelectedIndex = SclDataEdit.dp
             ButtonSetOk.Enabled = False
         End If
 
@@ -666,10 +659,8 @@ Partial Public Class Form1
     '***********************************************************************************************
     'タブ変更処理
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
-        Dim tbi As Integer
-        tbi = TabControl1.SelectedIndex
         MsgText.Clear()
-        Select Case tbi
+        Select Case TabControl1.SelectedIndex
             Case 0  'はかり編集
             Case 1  '品種編集
                 'タブ画面初期化処理
@@ -816,7 +807,7 @@ Partial Public Class Form1
                     TextBoxListItem1.Text = PluDataEdit.Lo.ToString("N" & CStr(PluSclData.dp))
                     TextBoxListItem2.Text = PluDataEdit.Hi.ToString("N" & CStr(PluSclData.dp))
                     '単重のみ小数点+1桁
-                    TextBoxListItem6.Text = PluDataEdit.Uw.ToString("N" & CStr(CInt(PluSclData.dp) + 1))
+                    TextBoxListItem6.Text = PluDataEdit.Uw.ToString("N" & CStr(PluSclData.dp + 1))
                 End If
                 LabelListItem3.Text = "適量前"
                 LabelListItem4.Text = "適量直前"
@@ -850,7 +841,7 @@ Partial Public Class Form1
 
                 ' Unit weight always gets one more decimal than the scale, for example dp 2 uses
                 ' "N3", so 0.125 shows as "0.125".
-                TextBoxListItem1.Text = PluDataEdit.Uw.ToString("N" & CStr(CInt(PluSclData.dp) + 1))
+                TextBoxListItem1.Text = PluDataEdit.Uw.ToString("N" & CStr(PluSclData.dp + 1))
                 ' In function 3 the limits and Pa are counts; CInt rounds half to even, so 2.5
                 ' shows as 2.
                 TextBoxListItem2.Text = CInt(PluDataEdit.Lo).ToString("D")

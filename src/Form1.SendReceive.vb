@@ -12,8 +12,6 @@ Partial Public Class Form1
     ''' the receive side to set ACK, CAN or error, or for a cancel request.
     ''' </summary>
     Private Sub ButtonPluSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPluSend.Click
-        Dim bCtrl As Boolean
-        Dim bArySendTmp() As Byte
         Dim maxSclId As Byte
         Dim maxPluno As Integer
         Dim bTest2nd As Boolean
@@ -22,12 +20,7 @@ Partial Public Class Form1
         Dim sclid, pluno As Byte
 
         ' Holding Ctrl while clicking logs every frame in readable form before it is sent.
-        bCtrl = (Control.ModifierKeys And Keys.Control) = Keys.Control
-        If bCtrl = True Then
-            bTest2nd = True
-        Else
-            bTest2nd = False
-        End If
+        bTest2nd = (Control.ModifierKeys And Keys.Control) = Keys.Control
 
         If Not SerialPort1.IsOpen Then
             Call serialInit()
@@ -87,9 +80,8 @@ Partial Public Class Form1
                         byLen = 9
                     End If
 
-                    bArySendTmp = 送信データ変換(sSndwk, byLen)
-                    bArySend = bArySendTmp
-                    bArySendLen = bArySendTmp.Length
+                    bArySend = 送信データ変換(sSndwk, byLen)
+                    bArySendLen = bArySend.Length
 
                     If bTest2nd = True Then
                         Test用送信データ表示()
@@ -183,30 +175,29 @@ Partial Public Class Form1
         End Select
 
         sData &= "MM" & SndSclData.id & ","
-        Dim pno As Integer = no
 
 
-        sData &= "CD" & SndPluData(pno).No.ToString("00") & ","
-        sData &= "NN" & SndPluData(pno).Name & ","
+        sData &= "CD" & SndPluData(no).No.ToString("00") & ","
+        sData &= "NN" & SndPluData(no).Name & ","
         Select Case SndSclData.fn
             Case FN_KF21
                 ' Right-aligns to 6 characters: 1500 becomes "  1500". A value longer than 6
                 ' characters keeps only its last 6.
-                sData &= "PL" & Strings.Right("        " & SndPluData(pno).Lo, 6) & ","
-                sData &= "PH" & Strings.Right("        " & SndPluData(pno).Hi, 6) & ","
+                sData &= "PL" & Strings.Right("        " & SndPluData(no).Lo, 6) & ","
+                sData &= "PH" & Strings.Right("        " & SndPluData(no).Hi, 6) & ","
             Case FN_KF22
-                sData &= "LL" & Strings.Right("        " & SndPluData(pno).Lo, 6) & ","
-                sData &= "LH" & Strings.Right("        " & SndPluData(pno).Hi, 6) & ","
+                sData &= "LL" & Strings.Right("        " & SndPluData(no).Lo, 6) & ","
+                sData &= "LH" & Strings.Right("        " & SndPluData(no).Hi, 6) & ","
             Case FN_KF23
-                sData &= "VL" & Strings.Right("        " & SndPluData(pno).Lo, 6) & ","
-                sData &= "VH" & Strings.Right("        " & SndPluData(pno).Hi, 6) & ","
+                sData &= "VL" & Strings.Right("        " & SndPluData(no).Lo, 6) & ","
+                sData &= "VH" & Strings.Right("        " & SndPluData(no).Hi, 6) & ","
         End Select
-        sData &= "LN" & Strings.Right("        " & SndPluData(pno).Pa, 6) & ","
+        sData &= "LN" & Strings.Right("        " & SndPluData(no).Pa, 6) & ","
         ' This field is cut to 3 characters, unlike the 6 used for the others.
-        sData &= "LJ" & Strings.Right("        " & SndPluData(pno).Jb, 3) & ","
-        sData &= "PT" & Strings.Right("        " & SndPluData(pno).Pt, 6) & ","
+        sData &= "LJ" & Strings.Right("        " & SndPluData(no).Jb, 3) & ","
+        sData &= "PT" & Strings.Right("        " & SndPluData(no).Pt, 6) & ","
         If SndSclData.fn = FN_KF22 Or SndSclData.fn = FN_KF23 Then
-            sData &= "UW" & Strings.Right("        " & SndPluData(pno).Uw, 6) & ","
+            sData &= "UW" & Strings.Right("        " & SndPluData(no).Uw, 6) & ","
         End If
 
         Return sData
@@ -434,7 +425,7 @@ Partial Public Class Form1
         Dim fnno, dp As Byte
         Dim valDesimal As Boolean
         Dim p As Byte
-        Dim sid, pluno As Integer
+        Dim sid As Integer
 
         If ComboBoxRcvSclId.SelectedIndex < 0 Or ComboBoxRcvSclId.SelectedIndex > 9 Then
             TextBoxRcvFunc.Text = ""
@@ -514,17 +505,16 @@ Partial Public Class Form1
 
         ' PLU numbers run from 1 to 99; index 0 is never shown.
         For p = 1 To 99
-            pluno = p
-            If RcvPluData(sid, pluno).Use = True Then
+            If RcvPluData(sid, p).Use = True Then
                 Select Case fnno
                     Case FN_KF21
                         ' KF21 keeps low/high, but the grid shows Lo as the target and Hi - Lo as
                         ' the tolerance. For example, Lo 500 and Hi 520 show as 500 and 20.
-                        DataGridViewRcv.Rows.Add(New Object() {p, RcvPluData(sid, pluno).Name, RcvPluData(sid, pluno).Lo, RcvPluData(sid, pluno).Hi - RcvPluData(sid, pluno).Lo, RcvPluData(sid, pluno).Pa, RcvPluData(sid, pluno).Jb, RcvPluData(sid, pluno).Pt})
+                        DataGridViewRcv.Rows.Add(New Object() {p, RcvPluData(sid, p).Name, RcvPluData(sid, p).Lo, RcvPluData(sid, p).Hi - RcvPluData(sid, p).Lo, RcvPluData(sid, p).Pa, RcvPluData(sid, p).Jb, RcvPluData(sid, p).Pt})
                     Case FN_KF22
-                        DataGridViewRcv.Rows.Add(New Object() {p, RcvPluData(sid, pluno).Name, RcvPluData(sid, pluno).Lo, RcvPluData(sid, pluno).Hi, RcvPluData(sid, pluno).Pa, RcvPluData(sid, pluno).Jb, RcvPluData(sid, pluno).Pt, RcvPluData(sid, pluno).Uw})
+                        DataGridViewRcv.Rows.Add(New Object() {p, RcvPluData(sid, p).Name, RcvPluData(sid, p).Lo, RcvPluData(sid, p).Hi, RcvPluData(sid, p).Pa, RcvPluData(sid, p).Jb, RcvPluData(sid, p).Pt, RcvPluData(sid, p).Uw})
                     Case FN_KF23
-                        DataGridViewRcv.Rows.Add(New Object() {p, RcvPluData(sid, pluno).Name, RcvPluData(sid, pluno).Uw, RcvPluData(sid, pluno).Lo, RcvPluData(sid, pluno).Hi, RcvPluData(sid, pluno).Pa, RcvPluData(sid, pluno).Jb, RcvPluData(sid, pluno).Pt})
+                        DataGridViewRcv.Rows.Add(New Object() {p, RcvPluData(sid, p).Name, RcvPluData(sid, p).Uw, RcvPluData(sid, p).Lo, RcvPluData(sid, p).Hi, RcvPluData(sid, p).Pa, RcvPluData(sid, p).Jb, RcvPluData(sid, p).Pt})
                 End Select
             End If
         Next

@@ -368,7 +368,7 @@ Partial Public Class Form1
                     dp = 0
                 End If
             Else
-                strBuf += CChar(Chr(bBuf(bufp)))
+                strBuf += Chr(bBuf(bufp))
 
                 If fData Then
                     If strBuf.Length = 2 Then
