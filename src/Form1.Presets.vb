@@ -416,7 +416,7 @@ Partial Public Class Form1
 
         ' Indices 0 to 100 exist but only 1 to 99 are used; True means no stored row of this mode
         ' was found for the slot yet, so the slot is inserted below if it is in use.
-        Dim ssvfsi(100) As Boolean
+        Dim fNoRow(100) As Boolean
 
         '品種ポジティブチェック
         Dim fsi As Boolean      'ポジティブ機能の有無を表す
@@ -453,7 +453,7 @@ Partial Public Class Form1
         cb = New OleDbCommandBuilder(da)
 
         For si = 1 To 99
-            ssvfsi(si) = True
+            fNoRow(si) = True
         Next
 
         '受信データ格納
@@ -481,7 +481,7 @@ Partial Public Class Form1
                     dt.Rows(i)(9) = SndPluData(si).Uw
                     ' Marks the slot as already present, so the insert loop below does not add a
                     ' second row with the same product number.
-                    ssvfsi(si) = False '既に応答有を記録。updateを保証
+                    fNoRow(si) = False '既に応答有を記録。updateを保証
                 End If
             Else
 
@@ -490,7 +490,7 @@ Partial Public Class Form1
 
         '応答が無かった品種は新規追加
         For si = 1 To 99
-            If SndPluData(si).Use = True And ssvfsi(si) = True Then
+            If SndPluData(si).Use = True And fNoRow(si) = True Then
                 dr = dt.NewRow
                 dr(0) = ssid
                 dr(1) = fsi

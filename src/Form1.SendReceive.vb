@@ -14,13 +14,13 @@ Partial Public Class Form1
     Private Sub ButtonPluSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonPluSend.Click
         Dim maxSclId As Byte
         Dim maxPluno As Integer
-        Dim bTest2nd As Boolean
+        Dim bTestDisp As Boolean
         Dim sSndwk As String
         Dim byLen As Byte
         Dim sclid, pluno As Byte
 
         ' Holding Ctrl while clicking logs every frame in readable form before it is sent.
-        bTest2nd = (Control.ModifierKeys And Keys.Control) = Keys.Control
+        bTestDisp = (Control.ModifierKeys And Keys.Control) = Keys.Control
 
         If Not SerialPort1.IsOpen Then
             Call serialInit()
@@ -83,7 +83,7 @@ Partial Public Class Form1
                     bArySend = 送信データ変換(sSndwk, byLen)
                     bArySendLen = bArySend.Length
 
-                    If bTest2nd = True Then
+                    If bTestDisp = True Then
                         Test用送信データ表示()
                     End If
 
@@ -216,9 +216,9 @@ Partial Public Class Form1
         Dim bydat As Byte
         Dim wk() As Byte
 
-        ' Default here is Encoding.Default, the system ANSI code page rather than ASCII. Names may
-        ' therefore become several bytes per character, and each byte goes into the checksum.
-        wk = ASCIIEncoding.Default.GetBytes(sBuf)
+        ' Encoding.Default is the system ANSI code page, not ASCII. Names may therefore become
+        ' several bytes per character, and each byte goes into the checksum.
+        wk = Encoding.Default.GetBytes(sBuf)
         ReDim work(512)
 
         work(0) = SOH
@@ -348,8 +348,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub ButtonRcvUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonRcvUpdate.Click
-        Dim z1, z2 As Byte
-        Dim z As Byte
+        Dim sidFirst, sidLast As Byte
+        Dim sid As Byte
 
         If CheckBoxRcvAllUpdate.Checked = False Then
 
@@ -357,34 +357,34 @@ Partial Public Class Form1
                 MsgText.Text = "はかりIDを選択してください"
                 Exit Sub
             Else
-                z = ComboBoxRcvSclId.SelectedIndex
+                sid = ComboBoxRcvSclId.SelectedIndex
                 ' An id above 9 marks a slot with nothing received.
-                If RcvSclData(z).id >= 10 Then
+                If RcvSclData(sid).id >= 10 Then
                     MsgText.Text = "未受信です"
                     Exit Sub
                 End If
             End If
 
-            z1 = z
-            z2 = z
+            sidFirst = sid
+            sidLast = sid
         Else
-            z1 = 0
-            z2 = 9
+            sidFirst = 0
+            sidLast = 9
         End If
 
-        For z = z1 To z2
-            If RcvSclData(z).id <= 9 Then
+        For sid = sidFirst To sidLast
+            If RcvSclData(sid).id <= 9 Then
 
                 ' In update-all mode, each scale is selected in turn so the grid shows the data
                 ' being written.
                 If CheckBoxRcvAllUpdate.Checked = True Then
-                    If z <> ComboBoxRcvSclId.SelectedIndex Then
-                        ComboBoxRcvSclId.SelectedIndex = z
+                    If sid <> ComboBoxRcvSclId.SelectedIndex Then
+                        ComboBoxRcvSclId.SelectedIndex = sid
                         受信データ表示()
                     End If
                 End If
 
-                はかり情報書き込み受信用(z)
+                はかり情報書き込み受信用(sid)
 
                 ' 受信用クリア
                 ComboBoxSetSclId.SelectedIndex = -1
@@ -393,14 +393,14 @@ Partial Public Class Form1
                 ButtonSetOk.Enabled = False
                 DataGridViewScale.CurrentCell = Nothing
 
-                品種データ書き込み受信用(z)
+                品種データ書き込み受信用(sid)
 
-                MsgText.Text = "はかりID:" & z & " の品種データを更新しました"
+                MsgText.Text = "はかりID:" & sid & " の品種データを更新しました"
 
-                Rcvデータ初期化はかり指定(z)
+                Rcvデータ初期化はかり指定(sid)
 
                 ' The receive panel is cleared only when it shows the scale just written.
-                If z = ComboBoxRcvSclId.SelectedIndex Then      ' UI更新
+                If sid = ComboBoxRcvSclId.SelectedIndex Then      ' UI更新
                     TextBoxRcvFunc.Clear()
                     TextBoxRcvDp.Clear()
                     DataGridViewRcv.Columns.Clear()
@@ -408,7 +408,7 @@ Partial Public Class Form1
                     ButtonRcvUpdate.Enabled = False
                 End If
 
-                受信データはかり指定表示(z)
+                受信データはかり指定表示(sid)
             End If
         Next
 
@@ -423,7 +423,7 @@ Partial Public Class Form1
         Dim sty1 As New DataGridViewCellStyle
         Dim sty2 As New DataGridViewCellStyle
         Dim fnno, dp As Byte
-        Dim valDesimal As Boolean
+        Dim valDecimal As Boolean
         Dim p As Byte
         Dim sid As Integer
 
@@ -470,7 +470,7 @@ Partial Public Class Form1
                 DataGridViewRcv.Columns(3).DefaultCellStyle = sty1
                 DataGridViewRcv.Columns(4).DefaultCellStyle = sty1
                 DataGridViewRcv.Columns(6).DefaultCellStyle = sty1
-                valDesimal = False
+                valDecimal = False
             Case FN_KF22
                 DataGridViewRcv.Columns.Add("Column1", "品種番号")
                 DataGridViewRcv.Columns.Add("Column2", "品名")
@@ -485,7 +485,7 @@ Partial Public Class Form1
                 DataGridViewRcv.Columns(4).DefaultCellStyle = sty1
                 DataGridViewRcv.Columns(6).DefaultCellStyle = sty1
                 DataGridViewRcv.Columns(7).DefaultCellStyle = sty2
-                valDesimal = False
+                valDecimal = False
             Case FN_KF23
                 DataGridViewRcv.Columns.Add("Column1", "品種番号")
                 DataGridViewRcv.Columns.Add("Column2", "品名")
@@ -497,7 +497,7 @@ Partial Public Class Form1
                 DataGridViewRcv.Columns.Add("Column8", "Ｐ風袋値")
                 DataGridViewRcv.Columns(2).DefaultCellStyle = sty2
                 DataGridViewRcv.Columns(7).DefaultCellStyle = sty1
-                valDesimal = True
+                valDecimal = True
             Case Else
                 TextBoxRcvCnt.Text = ""
                 Exit Sub

@@ -490,7 +490,7 @@ Partial Public Class Form1
         ' This is reached from the serial receive thread, so the work is marshalled to the UI
         ' thread. Invoke blocks, so the ACK in the caller goes out only after storing finishes.
         If Me.InvokeRequired Then
-            Me.Invoke(New Rcvデータ格納Delegete(AddressOf Rcvデータ格納))
+            Me.Invoke(New Rcvデータ格納Delegate(AddressOf Rcvデータ格納))
         Else
 
             sclId = 0

@@ -26,7 +26,7 @@ Partial Public Class Form1
     Public Delegate Sub DispMessageDelegate(ByVal s As String)
     Public Delegate Sub DispPinStatusDelegate()
 
-    Public Delegate Sub Rcvデータ格納Delegete()
+    Public Delegate Sub Rcvデータ格納Delegate()
 #End Region
 
 #Region "構造体定義"

@@ -18,7 +18,7 @@ Public Class paramClass
         iHandshake
         iDtrEnable
         iRtsEnable
-        iSpaseDisp
+        iSpaceDisp
         iCodeDisp
         iAllCodeDisp
         iInterval
@@ -29,8 +29,7 @@ Public Class paramClass
     ''' </summary>
     Private valParamCount As Integer = 12
     ''' <summary>
-    ''' The order must follow pIndex. These strings are the keys written to the file, so the file
-    ''' key stays "SpaceDisp" whatever the property is called.
+    ''' The order must follow pIndex. These strings are the keys written to the file.
     ''' </summary>
     Private aryKeyName As String() = New String() {"PortName", "BaudRate", "DataBits", "Parity", "StopBits", _
                                                    "Handshake", "DtrEnable", "RtsEnable", "SpaceDisp", _
@@ -203,9 +202,9 @@ Public Class paramClass
         End Set
     End Property
 
-    Public Property SpaseDisp() As Boolean
+    Public Property SpaceDisp() As Boolean
         Get
-            Dim str As String = LCase(aryValueData(pIndex.iSpaseDisp))
+            Dim str As String = LCase(aryValueData(pIndex.iSpaceDisp))
 
             If str = "false" Then
                 Return False
@@ -214,9 +213,9 @@ Public Class paramClass
         End Get
         Set(ByVal value As Boolean)
             If value = False Then
-                aryValueData(pIndex.iSpaseDisp) = "False"
+                aryValueData(pIndex.iSpaceDisp) = "False"
             Else
-                aryValueData(pIndex.iSpaseDisp) = "True"
+                aryValueData(pIndex.iSpaceDisp) = "True"
             End If
         End Set
     End Property
