@@ -313,11 +313,11 @@ Partial Public Class Form1
             id = dt.Rows(n).Item(0)
             SclData(id).fn = dt.Rows(n).Item(1)
             Select Case SclData(id).fn
-                Case 1
+                Case FN_KF21
                     SclData(id).fname = "定量"
-                Case 2
+                Case FN_KF22
                     SclData(id).fname = "チェッカ"
-                Case 3
+                Case FN_KF23
                     SclData(id).fname = "計数"
                 Case Else
                     SclData(id).fname = "未使用"
@@ -493,7 +493,7 @@ Partial Public Class Form1
 
         '個数タイプ
         Select Case SclFn
-            Case 1
+            Case FN_KF21
                 DataGridViewList.Columns.Add("Column1", "品種番号")
                 DataGridViewList.Columns.Add("Column2", "品名")
                 DataGridViewList.Columns.Add("Column3", "目標値")
@@ -512,7 +512,7 @@ Partial Public Class Form1
 
                 pnow = False
 
-            Case 2
+            Case FN_KF22
                 DataGridViewList.Columns.Add("Column1", "品種番号")
                 DataGridViewList.Columns.Add("Column2", "品名")
                 DataGridViewList.Columns.Add("Column3", "下限値")
@@ -529,7 +529,7 @@ Partial Public Class Form1
                 DataGridViewList.Columns(7).DefaultCellStyle = dcs2
 
                 pnow = False
-            Case 3
+            Case FN_KF23
                 DataGridViewList.Columns.Add("Column1", "品種番号")
                 DataGridViewList.Columns.Add("Column2", "品名")
                 DataGridViewList.Columns.Add("Column3", "単重")
@@ -589,13 +589,13 @@ Partial Public Class Form1
                 PluData(n2).Uw = dt.Rows(n).Item(9)
 
                 Select Case SclFn
-                    Case 1
+                    Case FN_KF21
                         ' Mode 1 shows 下限値 as 目標値 and the gap up to 上限値 as 許容値, so a row with Lo
                         ' 100 and Hi 105 shows 目標値 100 and 許容値 5.
                         DataGridViewList.Rows.Add(n2, PluData(n2).Name, PluData(n2).Lo, PluData(n2).Hi - PluData(n2).Lo, PluData(n2).Pa, PluData(n2).Jb, PluData(n2).Pt)
-                    Case 2
+                    Case FN_KF22
                         DataGridViewList.Rows.Add(n2, PluData(n2).Name, PluData(n2).Lo, PluData(n2).Hi, PluData(n2).Pa, PluData(n2).Jb, PluData(n2).Pt, PluData(n2).Uw)
-                    Case 3
+                    Case FN_KF23
                         DataGridViewList.Rows.Add(n2, PluData(n2).Name, PluData(n2).Uw, PluData(n2).Lo, PluData(n2).Hi, PluData(n2).Pa, PluData(n2).Jb, PluData(n2).Pt)
                 End Select
 
@@ -658,13 +658,13 @@ Partial Public Class Form1
 
         '個数タイプ
         Select Case SclFn
-            Case 1
+            Case FN_KF21
                 pnow = False
 
-            Case 2
+            Case FN_KF22
                 pnow = False
 
-            Case 3
+            Case FN_KF23
                 pnow = True
 
             ' An unused scale returns with all 100 slots cleared and SndPluDataCnt at 0.

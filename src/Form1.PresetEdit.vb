@@ -18,7 +18,7 @@ Partial Public Class Form1
         If PluDataEdit.No >= 1 And PluDataEdit.No <= 99 Then
             ' For fn 3 the first box holds Uw instead of Lo, so the value that opens the other
             ' boxes changes with it.
-            If PluSclData.fn <> 3 Then
+            If PluSclData.fn <> FN_KF23 Then
                 If PluDataEdit.Lo > 0 Then
                     fInpSet = True
                 End If
@@ -39,7 +39,7 @@ Partial Public Class Form1
             Select Case PluSclData.fn
                 ' fn 1 and 2 use the layout Lo, Hi, Pa, Jb, Pt; only fn 2 uses Item6, for Uw. Hi
                 ' below Lo or Pa above Lo is flagged.
-                Case 1
+                Case FN_KF21
                     ' 上限値
                     If PluDataEdit.Hi >= PluDataEdit.Lo Then
                         TextBoxListItem2.BackColor = SystemColors.Window
@@ -56,7 +56,7 @@ Partial Public Class Form1
                     TextBoxListItem5.BackColor = SystemColors.Window
                     ' fn 1 has no Uw, so Item6 is shown as unused.
                     TextBoxListItem6.BackColor = SystemColors.Control
-                Case 2
+                Case FN_KF22
                     ' 上限値
                     If PluDataEdit.Hi >= PluDataEdit.Lo Then
                         TextBoxListItem2.BackColor = SystemColors.Window
@@ -74,7 +74,7 @@ Partial Public Class Form1
                     TextBoxListItem6.BackColor = SystemColors.Window
                 ' fn 3 moves every field one box right: Uw, Lo, Hi, Pa, Jb, Pt, with the same Hi
                 ' and Pa rules.
-                Case 3
+                Case FN_KF23
                     TextBoxListItem2.BackColor = SystemColors.Window
                     ' 上限値
                     If PluDataEdit.Hi >= PluDataEdit.Lo Then
@@ -236,7 +236,7 @@ Partial Public Class Form1
             Return True
         Else
             ' Uw is skipped for fn 1 because that layout has no box for it.
-            If PluSclData.fn <> 1 Then
+            If PluSclData.fn <> FN_KF21 Then
                 If PluDataEdit.Uw <> PluData(PluDataEdit.No).Uw Then
                     Return True
                 End If
@@ -374,18 +374,18 @@ Partial Public Class Form1
 
         If Not IsNumeric(TextBoxListItem1.Text) Or PluSclData.fn = 0 Then
             ' 未入力
-            If PluSclData.fn <> 3 Then
+            If PluSclData.fn <> FN_KF23 Then
                 PluDataEdit.Lo = Nothing
             Else
                 PluDataEdit.Uw = Nothing
             End If
             EditDataChk()
         Else
-            If PluSclData.fn <> 3 Then
+            If PluSclData.fn <> FN_KF23 Then
                 PluDataEdit.Lo = TextBoxListItem1.Text
                 ' For fn 1 Hi is kept as Lo plus the offset typed in Item2, so changing Lo moves
                 ' Hi with it.
-                If PluSclData.fn = 1 Then
+                If PluSclData.fn = FN_KF21 Then
                     If IsNumeric(TextBoxListItem2.Text) Then
                         PluDataEdit.Hi = PluDataEdit.Lo + CSng(TextBoxListItem2.Text)
                     End If
@@ -417,8 +417,8 @@ Partial Public Class Form1
 
         If Not IsNumeric(TextBoxListItem2.Text) Or PluSclData.fn = 0 Then
             ' 未入力
-            If PluSclData.fn <> 3 Then
-                If PluSclData.fn = 1 Then
+            If PluSclData.fn <> FN_KF23 Then
+                If PluSclData.fn = FN_KF21 Then
                     PluDataEdit.Hi = Nothing
                 Else
                     PluDataEdit.Hi = Nothing
@@ -429,8 +429,8 @@ Partial Public Class Form1
             ' 入力チェック
             EditDataChk()
         Else
-            If PluSclData.fn <> 3 Then
-                If PluSclData.fn = 1 Then
+            If PluSclData.fn <> FN_KF23 Then
+                If PluSclData.fn = FN_KF21 Then
                     ' fn 1 takes Hi as an offset above Lo: Lo 100 with 5 typed gives Hi 105. fn 2
                     ' takes the value as entered.
                     PluDataEdit.Hi = PluDataEdit.Lo + CSng(TextBoxListItem2.Text)
@@ -463,14 +463,14 @@ Partial Public Class Form1
 
         If Not IsNumeric(TextBoxListItem3.Text) Or PluSclData.fn = 0 Then
             ' 未入力
-            If PluSclData.fn <> 3 Then
+            If PluSclData.fn <> FN_KF23 Then
                 PluDataEdit.Pa = Nothing
             Else
                 PluDataEdit.Hi = Nothing
             End If
             EditDataChk()
         Else
-            If PluSclData.fn <> 3 Then
+            If PluSclData.fn <> FN_KF23 Then
                 PluDataEdit.Pa = TextBoxListItem3.Text
             Else
                 PluDataEdit.Hi = CInt(TextBoxListItem3.Text)
@@ -500,7 +500,7 @@ Partial Public Class Form1
 
         If Not IsNumeric(TextBoxListItem4.Text) Or PluSclData.fn = 0 Then
             ' 未入力
-            If PluSclData.fn <> 3 Then
+            If PluSclData.fn <> FN_KF23 Then
                 PluDataEdit.Jb = Nothing
             Else
                 PluDataEdit.Pa = Nothing
@@ -509,7 +509,7 @@ Partial Public Class Form1
             EditDataChk()
         Else
             wk = CLng(TextBoxListItem4.Text)
-            If PluSclData.fn <> 3 Then
+            If PluSclData.fn <> FN_KF23 Then
                 ' An out-of-range entry puts the previous value back; that assignment re-enters
                 ' this handler with the old value, and the caret is set to the end.
                 If wk >= 0 And wk <= 255 Then
@@ -551,7 +551,7 @@ Partial Public Class Form1
 
         If Not IsNumeric(TextBoxListItem5.Text) Or PluSclData.fn = 0 Then
             ' 未入力
-            If PluSclData.fn <> 3 Then
+            If PluSclData.fn <> FN_KF23 Then
                 PluDataEdit.Pt = Nothing
             Else
                 PluDataEdit.Jb = Nothing
@@ -559,7 +559,7 @@ Partial Public Class Form1
             ' 入力チェック
             EditDataChk()
         Else
-            If PluSclData.fn <> 3 Then
+            If PluSclData.fn <> FN_KF23 Then
                 PluDataEdit.Pt = TextBoxListItem5.Text
             Else
                 wk = CLng(TextBoxListItem5.Text)
@@ -591,16 +591,16 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        If Not IsNumeric(TextBoxListItem6.Text) Or PluSclData.fn = 0 Or PluSclData.fn = 1 Then
+        If Not IsNumeric(TextBoxListItem6.Text) Or PluSclData.fn = 0 Or PluSclData.fn = FN_KF21 Then
             ' 未入力
-            If PluSclData.fn = 2 Then
+            If PluSclData.fn = FN_KF22 Then
                 PluDataEdit.Uw = Nothing
-            ElseIf PluSclData.fn = 3 Then
+            ElseIf PluSclData.fn = FN_KF23 Then
                 PluDataEdit.Pt = Nothing
             End If
             EditDataChk()
         Else
-            If PluSclData.fn <> 3 Then
+            If PluSclData.fn <> FN_KF23 Then
                 PluDataEdit.Uw = TextBoxListItem6.Text
             Else
                 PluDataEdit.Pt = TextBoxListItem6.Text

@@ -32,7 +32,7 @@ Partial Public Class Form1
         fn = SclData(ssid).fn
 
         'ポジティブ機能が有効なら1 無効なら0
-        If fn <> 3 Then
+        If fn <> FN_KF23 Then
             fsi = False
         Else
             fsi = True
@@ -78,14 +78,14 @@ Partial Public Class Form1
 
             '新規レコードの表示
             Select Case fn
-                Case 1
+                Case FN_KF21
                     ' Column layout depends on the function: function 1 shows Hi minus Lo as the
                     ' tolerance, for example Lo 10.0 and Hi 10.5 give 0.5, and function 3 puts the
                     ' unit weight third.
                     DataGridViewList.Rows.Add(PluDataEdit.No, PluDataEdit.Name, PluDataEdit.Lo, (PluDataEdit.Hi - PluDataEdit.Lo), PluDataEdit.Pa, PluDataEdit.Jb, PluDataEdit.Pt)
-                Case 2
+                Case FN_KF22
                     DataGridViewList.Rows.Add(PluDataEdit.No, PluDataEdit.Name, PluDataEdit.Lo, PluDataEdit.Hi, PluDataEdit.Pa, PluDataEdit.Jb, PluDataEdit.Pt, PluDataEdit.Uw)
-                Case 3
+                Case FN_KF23
                     DataGridViewList.Rows.Add(PluDataEdit.No, PluDataEdit.Name, PluDataEdit.Uw, PluDataEdit.Lo, PluDataEdit.Hi, PluDataEdit.Pa, PluDataEdit.Jb, PluDataEdit.Pt)
             End Select
         Else
@@ -113,20 +113,20 @@ Partial Public Class Form1
                     '品名
                     DataGridViewList.Rows(i).Cells(1).Value = PluDataEdit.Name
                     Select Case fn
-                        Case 1
+                        Case FN_KF21
                             DataGridViewList.Rows(i).Cells(2).Value = PluDataEdit.Lo
                             DataGridViewList.Rows(i).Cells(3).Value = (PluDataEdit.Hi - PluDataEdit.Lo)
                             DataGridViewList.Rows(i).Cells(4).Value = PluDataEdit.Pa
                             DataGridViewList.Rows(i).Cells(5).Value = PluDataEdit.Jb
                             DataGridViewList.Rows(i).Cells(6).Value = PluDataEdit.Pt
-                        Case 2
+                        Case FN_KF22
                             DataGridViewList.Rows(i).Cells(2).Value = PluDataEdit.Lo
                             DataGridViewList.Rows(i).Cells(3).Value = PluDataEdit.Hi
                             DataGridViewList.Rows(i).Cells(4).Value = PluDataEdit.Pa
                             DataGridViewList.Rows(i).Cells(5).Value = PluDataEdit.Jb
                             DataGridViewList.Rows(i).Cells(6).Value = PluDataEdit.Pt
                             DataGridViewList.Rows(i).Cells(7).Value = PluDataEdit.Uw
-                        Case 3
+                        Case FN_KF23
                             DataGridViewList.Rows(i).Cells(2).Value = PluDataEdit.Uw
                             DataGridViewList.Rows(i).Cells(3).Value = PluDataEdit.Lo
                             DataGridViewList.Rows(i).Cells(4).Value = PluDataEdit.Hi
@@ -172,7 +172,7 @@ Partial Public Class Form1
         fn = SclData(ssid).fn
 
         'ポジティブ機能が有効なら1 無効なら0
-        If fn <> 3 Then
+        If fn <> FN_KF23 Then
             fsi = False
         Else
             fsi = True
@@ -238,7 +238,7 @@ Partial Public Class Form1
         'ポジティブチェック
         Dim fsi As Boolean
 
-        If SclData(sid).fn <> 3 Then
+        If SclData(sid).fn <> FN_KF23 Then
             fsi = False
         Else
             fsi = True
@@ -306,7 +306,7 @@ Partial Public Class Form1
         fn = SclData(ssid).fn
 
         'ポジティブ機能が有効なら1 無効なら0
-        If fn <> 3 Then
+        If fn <> FN_KF23 Then
             fsi = False
         Else
             fsi = True
@@ -429,7 +429,7 @@ Partial Public Class Form1
 
 
         'ポジティブ機能が無効なら0(False) 有効なら1(True)
-        If fn <> 3 Then
+        If fn <> FN_KF23 Then
             fsi = False
         Else
             fsi = True
@@ -785,8 +785,8 @@ Partial Public Class Form1
             TextBoxListName.Text = PluDataEdit.Name
 
             '機能運用:視制とポジティブ機能視制
-            If PluSclData.fn <> 3 Then
-                If PluSclData.fn = 1 Then
+            If PluSclData.fn <> FN_KF23 Then
+                If PluSclData.fn = FN_KF21 Then
                     ' Function 1 shows Lo as the target and Hi minus Lo as the tolerance, for
                     ' example Lo 2.00 and Hi 2.05 at dp 2 give "2.00" and "0.05".
                     kansan = PluDataEdit.Hi - PluDataEdit.Lo

@@ -512,9 +512,9 @@ Partial Public Class Form1
                         sclId = CByte(RcvDataAry(idx).data)
                     Case "KF"
                         Select Case RcvDataAry(idx).data
-                            Case "21" : fno = 1
-                            Case "22" : fno = 2
-                            Case "23" : fno = 3
+                            Case "21" : fno = FN_KF21
+                            Case "22" : fno = FN_KF22
+                            Case "23" : fno = FN_KF23
                             Case Else : fno = 0
                         End Select
                     Case "CD"
@@ -547,7 +547,7 @@ Partial Public Class Form1
                     Case "UW"
                         RcvPluData(sclId, pno).Uw = CSng(RcvDataAry(idx).data)
                         wdp = CByte(RcvDataAry(idx).dp)
-                        If fno = 3 Then
+                        If fno = FN_KF23 Then
                             If RcvPluData(sclId, pno).Uw = 0 Then RcvPluData(sclId, pno).Use = False
                         End If
 
@@ -561,11 +561,11 @@ Partial Public Class Form1
                 RcvSclData(sclId).id = sclId
                 RcvSclData(sclId).fn = fno
                 Select Case fno
-                    Case 1
+                    Case FN_KF21
                         RcvSclData(sclId).fname = "定量"
-                    Case 2
+                    Case FN_KF22
                         RcvSclData(sclId).fname = "チェッカ"
-                    Case 3
+                    Case FN_KF23
                         RcvSclData(sclId).fname = "計数"
                     Case Else
                         RcvSclData(sclId).fname = "未使用"
@@ -573,7 +573,7 @@ Partial Public Class Form1
                 ' For counting (fno 3), the scale's decimal places come from the unit weight minus
                 ' one: UW "1.25" gives wdp 2 and dp 1. Otherwise they come from the last PL or LL
                 ' limit.
-                If fno = 3 And wdp > 0 Then
+                If fno = FN_KF23 And wdp > 0 Then
                     RcvSclData(sclId).dp = wdp - 1
                 Else
                     RcvSclData(sclId).dp = ldp
