@@ -570,7 +570,7 @@ Partial Public Class Form1
         'データをコピー
         Dim n As Integer
         For n = 0 To dt.Rows.Count - 1
-            ' The 品種番号 is used directly as the array index. The reset at 474 covers slots 0 to 99
+            ' The 品種番号 is used directly as the array index. The reset above covers slots 0 to 99
             ' only.
             n2 = dt.Rows(n).Item(2)
             ' Only rows whose 個数タイプ matches the scale mode are listed. Mode 3 takes True rows and

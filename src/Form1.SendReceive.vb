@@ -524,8 +524,9 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Builds exactly one row per scale ID 0-9 in order, so a row index equals the scale ID; 298,
-    ''' 314 and 519 rely on this. Scales with nothing received show a count of 0.
+    ''' Builds exactly one row per scale ID 0-9 in order, so a row index equals the scale ID;
+    ''' ButtonRcvEnd_Click, ComboBoxRcvSclId_SelectedIndexChanged and 受信データはかり指定表示 rely on
+    ''' this. Scales with nothing received show a count of 0.
     ''' </summary>
     Private Sub 受信データはかり表示()
         Dim sid As Byte
