@@ -483,10 +483,10 @@ Partial Public Class Form1
         PluDataEdit.Pt = 0
         PluDataEdit.Uw = 0
 
-        Dim n2 As Byte
+        Dim pno As Byte
         ' Every slot is reset so that product numbers absent from the table read as unused.
-        For n2 = 0 To 99
-            PluData(n2) = PluDataEdit
+        For pno = 0 To 99
+            PluData(pno) = PluDataEdit
         Next
 
         PluDataCnt = 0
@@ -572,31 +572,31 @@ Partial Public Class Form1
         For n = 0 To dt.Rows.Count - 1
             ' The 品種番号 is used directly as the array index. The reset above covers slots 0 to 99
             ' only.
-            n2 = dt.Rows(n).Item(2)
+            pno = dt.Rows(n).Item(2)
             ' Only rows whose 個数タイプ matches the scale mode are listed. Mode 3 takes True rows and
             ' modes 1 and 2 take False, so one scale can hold a weight preset and a count preset
             ' under the same 品種番号.
             If dt.Rows(n).Item(1) = pnow Then
                 cnt = cnt + 1
-                PluData(n2).Use = True
-                PluData(n2).No = n2
-                PluData(n2).Name = dt.Rows(n).Item(3)
-                PluData(n2).Lo = dt.Rows(n).Item(4)
-                PluData(n2).Hi = dt.Rows(n).Item(5)
-                PluData(n2).Pa = dt.Rows(n).Item(6)
-                PluData(n2).Jb = dt.Rows(n).Item(7)
-                PluData(n2).Pt = dt.Rows(n).Item(8)
-                PluData(n2).Uw = dt.Rows(n).Item(9)
+                PluData(pno).Use = True
+                PluData(pno).No = pno
+                PluData(pno).Name = dt.Rows(n).Item(3)
+                PluData(pno).Lo = dt.Rows(n).Item(4)
+                PluData(pno).Hi = dt.Rows(n).Item(5)
+                PluData(pno).Pa = dt.Rows(n).Item(6)
+                PluData(pno).Jb = dt.Rows(n).Item(7)
+                PluData(pno).Pt = dt.Rows(n).Item(8)
+                PluData(pno).Uw = dt.Rows(n).Item(9)
 
                 Select Case SclFn
                     Case FN_KF21
                         ' Mode 1 shows 下限値 as 目標値 and the gap up to 上限値 as 許容値, so a row with Lo
                         ' 100 and Hi 105 shows 目標値 100 and 許容値 5.
-                        DataGridViewList.Rows.Add(n2, PluData(n2).Name, PluData(n2).Lo, PluData(n2).Hi - PluData(n2).Lo, PluData(n2).Pa, PluData(n2).Jb, PluData(n2).Pt)
+                        DataGridViewList.Rows.Add(pno, PluData(pno).Name, PluData(pno).Lo, PluData(pno).Hi - PluData(pno).Lo, PluData(pno).Pa, PluData(pno).Jb, PluData(pno).Pt)
                     Case FN_KF22
-                        DataGridViewList.Rows.Add(n2, PluData(n2).Name, PluData(n2).Lo, PluData(n2).Hi, PluData(n2).Pa, PluData(n2).Jb, PluData(n2).Pt, PluData(n2).Uw)
+                        DataGridViewList.Rows.Add(pno, PluData(pno).Name, PluData(pno).Lo, PluData(pno).Hi, PluData(pno).Pa, PluData(pno).Jb, PluData(pno).Pt, PluData(pno).Uw)
                     Case FN_KF23
-                        DataGridViewList.Rows.Add(n2, PluData(n2).Name, PluData(n2).Uw, PluData(n2).Lo, PluData(n2).Hi, PluData(n2).Pa, PluData(n2).Jb, PluData(n2).Pt)
+                        DataGridViewList.Rows.Add(pno, PluData(pno).Name, PluData(pno).Uw, PluData(pno).Lo, PluData(pno).Hi, PluData(pno).Pa, PluData(pno).Jb, PluData(pno).Pt)
                 End Select
 
             End If
@@ -687,20 +687,20 @@ Partial Public Class Form1
         'データをコピー
         Dim i As Integer
         For i = 0 To dt.Rows.Count - 1
-            Dim n2 As Byte
-            n2 = dt.Rows(i).Item(2)
+            Dim pno As Byte
+            pno = dt.Rows(i).Item(2)
             If dt.Rows(i).Item(1) = pnow Then
                 cnt = cnt + 1
 
-                SndPluData(n2).Use = True
-                SndPluData(n2).No = n2
-                SndPluData(n2).Name = dt.Rows(i).Item(3)
-                SndPluData(n2).Lo = dt.Rows(i).Item(4)
-                SndPluData(n2).Hi = dt.Rows(i).Item(5)
-                SndPluData(n2).Pa = dt.Rows(i).Item(6)
-                SndPluData(n2).Jb = dt.Rows(i).Item(7)
-                SndPluData(n2).Pt = dt.Rows(i).Item(8)
-                SndPluData(n2).Uw = dt.Rows(i).Item(9)
+                SndPluData(pno).Use = True
+                SndPluData(pno).No = pno
+                SndPluData(pno).Name = dt.Rows(i).Item(3)
+                SndPluData(pno).Lo = dt.Rows(i).Item(4)
+                SndPluData(pno).Hi = dt.Rows(i).Item(5)
+                SndPluData(pno).Pa = dt.Rows(i).Item(6)
+                SndPluData(pno).Jb = dt.Rows(i).Item(7)
+                SndPluData(pno).Pt = dt.Rows(i).Item(8)
+                SndPluData(pno).Uw = dt.Rows(i).Item(9)
             End If
 
         Next
