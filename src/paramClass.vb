@@ -359,7 +359,7 @@ Public Class paramClass
     Private Function NewParameter() As Boolean
         Dim docXml As New XmlDocument
         Dim declXml As XmlDeclaration
-        Dim rootElm As XmlElement
+        Dim paramElm As XmlElement
         Dim xmlnode As XmlNode
         Dim i As Integer
 
@@ -375,13 +375,13 @@ Public Class paramClass
         xmlnode = docXml("configuration")("serialSettings")
 
         For i = 0 To valParamCount - 1
-            rootElm = docXml.CreateElement("param")
+            paramElm = docXml.CreateElement("param")
             'key属性を追加
-            Call rootElm.SetAttribute("key", aryKeyName(i))
+            Call paramElm.SetAttribute("key", aryKeyName(i))
             'value属性を追加
-            Call rootElm.SetAttribute("value", aryValueData(i))
+            Call paramElm.SetAttribute("value", aryValueData(i))
             'XmlElementオブジェクトをドキュメントに追加
-            xmlnode.AppendChild(rootElm)
+            xmlnode.AppendChild(paramElm)
         Next
 
         Try
